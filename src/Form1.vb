@@ -14,8 +14,8 @@ Public Class Form1
     Private pbH As Integer 'Hauteur de la picturebox originelle
     Private pbTop As Integer 'Position supporieure de la picturebox originelle
     Private pbLeft As Integer 'Position latérale de la picturebox originelle
-    Private WithEvents OFD
-    Private WithEvents FSo
+    Private WithEvents OFD As Object
+    Private WithEvents FSo As Object
 
 
     Private Sub DimL_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DimL.ValueChanged
@@ -64,8 +64,8 @@ Public Class Form1
     End Sub
 
 
-    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosing
-        Application.Exit()
+    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -76,9 +76,9 @@ Public Class Form1
         ' arguments the picture box stays empty.
         For Each motif In My.Application.CommandLineArgs
             TextBox2.Text = motif
-            PictureBox1.ImageLocation = TextBox2.Text
 
         Next
+        PictureBox1.ImageLocation = TextBox2.Text
         ' This folder holds lien.txt and list.txt. CreateDirectory does nothing when it already
         ' exists.
         str = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT"
