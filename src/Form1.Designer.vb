@@ -72,7 +72,7 @@ Partial Class Form1
         Me.TextBox1.Name = "TextBox1"
         Me.TextBox1.Size = New System.Drawing.Size(1, 20)
         Me.TextBox1.TabIndex = 0
-        Me.TextBox1.Text = "c:\windows\temp\dratelor.png"
+        Me.TextBox1.Text = "c:\windows\temp\dratelor.jpg"
         '
         'niMain
         '
