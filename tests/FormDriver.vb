@@ -22,7 +22,8 @@ Module FormDriver
     ''' argument (the test host's) has ended.
     ''' </summary>
     Function StartForm(ByVal picture As Image) As Form1
-        Directory.CreateDirectory(Path.GetDirectoryName(Home))
+        ' The program's temporary c:\windows\temp\dratelor.jpg goes to the working folder.
+        Environment.CurrentDirectory = Directory.CreateDirectory(Path.GetDirectoryName(Home)).FullName
         Environment.SetEnvironmentVariable("UserProfile", Home)
         Dim form As New Form1()
         Dim box = Find(Of PictureBox)(form, "PictureBox1")
