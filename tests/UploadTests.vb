@@ -42,6 +42,18 @@ Public Class UploadTests
     End Sub
 
     <Fact>
+    Sub ImageshackByDefaultWritesTheAnsweredLink()
+        Dim list = Link("list.txt")
+        Using form = StartForm(New Bitmap(1024, 768)), timer = AnswerMessages()
+            Dim upload = Me.Upload(form)
+            Dim answered = "http://imageshack.us/img/" & Path.GetFileName(upload(1))
+            Assert.Equal("imageshack", upload(0))
+            Assert.Equal(answered, Link("lien.txt"))
+            Assert.Equal(list & answered & "|", Link("list.txt"))
+        End Using
+    End Sub
+
+    <Fact>
     Sub UpYourPicsWritesTheLinkOfTheStoredImage()
         Using form = StartForm(New Bitmap(1024, 768)), timer = AnswerMessages()
             Find(Of CheckBox)(form, "CheckBox3").Checked = True

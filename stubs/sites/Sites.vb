@@ -45,6 +45,9 @@ Module Sites
                 Else
                     reply = "<html><body>Forum : [img]www.team-aaz.com/up-pics/images/" & Store("up-pics", file) & ".jpg[/img]</body></html>"
                 End If
+            Case "www.imageshack.us/upload_api.php"
+                Dim file = Part(body, request.ContentType, "file")
+                reply = "<imginfo><links><image_link>http://imageshack.us/img/" & Store("imageshack", file) & ".jpg</image_link></links></imginfo>"
             Case Else
                 context.Response.StatusCode = 404
                 reply = ""
