@@ -29,7 +29,7 @@ Public Class UploadTests
         Using form = StartForm(New Bitmap(1024, 768)), timer = AnswerMessages()
             Find(Of CheckBox)(form, "CheckBox1").Checked = True
             Dim upload = Me.Upload(form)
-            Dim answered = "http://i.imgur.com/" & Path.GetFileNameWithoutExtension(upload(1)) & ".jpg"
+            Dim answered = "http://i.imgur.com/" & Path.GetFileName(upload(1))
             Assert.Equal("imgur", upload(0))
             Assert.Equal(answered, Link("lien.txt"))
             Assert.Equal(list & answered & "|", Link("list.txt"))
