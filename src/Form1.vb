@@ -572,7 +572,6 @@ Public Class Form1
                         Button3.Enabled = True
                         DimL.Enabled = True
                         DimH.Enabled = True
-                        Application.Exit()
                     End If
                 Loop
             End Using

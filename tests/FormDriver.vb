@@ -54,7 +54,7 @@ Module FormDriver
         AddHandler timer.Tick,
             Sub()
                 For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If TypeOf open IsNot Form1 Then
+                    If open.Modal Then
                         Messages.Add(MessageText(open))
                         open.Close()
                     End If

@@ -13,13 +13,14 @@ Public Class UploadTests
     End Function
 
     ''' <summary>
-    ''' Clicks "Lancer l'upload" and pumps until the program has ended; returns the stand-in's line
+    ''' Clicks "Lancer l'upload" and pumps until the button is back; returns the stand-in's line
     ''' for the upload: site, stored file and byte count.
     ''' </summary>
     Private Function Upload(ByVal form As Form1) As String()
         Dim count = Sites.Lines.Count
-        Find(Of Button)(form, "Button3").PerformClick()
-        PumpUntil(Function() form.IsDisposed AndAlso Sites.Lines.Count > count)
+        Dim launch = Find(Of Button)(form, "Button3")
+        launch.PerformClick()
+        PumpUntil(Function() launch.Enabled AndAlso Sites.Lines.Count > count)
         Return Sites.Lines.Last().Split(" "c)
     End Function
 
@@ -34,6 +35,9 @@ Public Class UploadTests
             Assert.Equal(answered, Link("lien.txt"))
             Assert.Equal(list & answered & "|", Link("list.txt"))
             Assert.Equal(answered, Clipboard.GetText())
+            ' The form stays open, enlarged to show the links and their copy buttons.
+            Assert.False(form.IsDisposed)
+            Assert.Equal(270, form.Height)
             Using stored = Image.FromFile(upload(1))
                 Assert.Equal(Imaging.ImageFormat.Jpeg, stored.RawFormat)
                 Assert.Equal(New Size(1024, 768), stored.Size)
