@@ -231,8 +231,8 @@ Public Class Form1
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
-        ' The controls disabled here are re-enabled only in RunWorkerCompleted, and only when a
-        ' link line is found there.
+        ' The controls disabled here are re-enabled only in RunWorkerCompleted, when a link line
+        ' is found there or the upload failed.
         PictureBox2.Visible = True
         Button6.Enabled = False
         Button3.Enabled = False
@@ -510,11 +510,10 @@ Public Class Form1
                 TextBox4.Text = "http://" & variableiu(1).Replace("img]", "")
                 Me.LinkLabel1.Text = Me.TextBox4.Text
             Catch ex As Exception
-                MsgBox("Echec: Probleme de serveur ou de connection..." + vbNewLine + "Vérifiez votre connection ou ré-essayez ulterieurement...")
+                ' RunWorkerCompleted says "Echec", and no link of an earlier upload is written.
+                Throw
             End Try
 
-            ' This runs even when the upload failed; TextBox4 then still holds whatever it had
-            ' before.
             Try
                 Dim pathimg2 As String
                 pathimg2 = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "list.txt"
@@ -544,6 +543,15 @@ Public Class Form1
         Dim filepath As String = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "lien.txt"
 
         Me.ListView1.Items.Clear()
+
+        If e.Error IsNot Nothing Then
+            MsgBox("Echec: Probleme de serveur ou de connection..." + vbNewLine + "Vérifiez votre connection ou ré-essayez ulterieurement...")
+            PictureBox2.Visible = False
+            Button6.Enabled = True
+            Button3.Enabled = True
+            DimL.Enabled = True
+            DimH.Enabled = True
+        End If
 
         If File.Exists(filepath) Then
             Dim infos() As String = New String() {"", "", "", "", ""} 'Création d'un tableau de taille 5.

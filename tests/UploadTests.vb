@@ -80,28 +80,54 @@ Public Class UploadTests
     End Sub
 
     <Fact>
-    Sub UpYourPicsWithNoLinkInTheAnswerSaysEchec()
+    Sub ImgurOutOfReachSaysEchecAndGivesTheButtonsBack()
+        Dim sites = WebRequest.DefaultWebProxy
+        Using form = StartForm(New Bitmap(64, 48)), timer = AnswerMessages()
+            WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & SitesFixture.FreePort())
+            Try
+                Find(Of CheckBox)(form, "CheckBox1").Checked = True
+                Find(Of Button)(form, "Button3").PerformClick()
+                PumpUntil(Function() Messages.Any(Function(text) text.StartsWith("Echec")))
+            Finally
+                WebRequest.DefaultWebProxy = sites
+            End Try
+            Assert.True(Find(Of Button)(form, "Button3").Enabled)
+            Assert.True(Find(Of Button)(form, "Button6").Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub UpYourPicsWithNoLinkAfterALinkSaysEchecAndKeepsNoOldLink()
         Dim port = SitesFixture.FreePort()
         Dim sites = WebRequest.DefaultWebProxy
         Using site As New HttpListener(), form = StartForm(New Bitmap(1024, 768)), timer = AnswerMessages()
             site.Prefixes.Add("http://*:" & port & "/")
             site.Start()
             Dim answered = Task.Run(Sub()
-                                        Using response = site.GetContext().Response
-                                            Dim page = Encoding.UTF8.GetBytes("<html><body>Erreur</body></html>")
-                                            response.OutputStream.Write(page, 0, page.Length)
-                                        End Using
+                                        For Each answer In {"[img]www.team-aaz.com/up-pics/images/a.jpg[/img]", "<html><body>Erreur</body></html>"}
+                                            Using response = site.GetContext().Response
+                                                Dim page = Encoding.UTF8.GetBytes(answer)
+                                                response.OutputStream.Write(page, 0, page.Length)
+                                            End Using
+                                        Next
                                     End Sub)
             WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & port)
+            Dim list As String
             Try
                 Find(Of CheckBox)(form, "CheckBox3").Checked = True
-                Find(Of Button)(form, "Button3").PerformClick()
-                ' After the message, the worker writes TextBox4's text to lien.txt, which it deleted first.
-                PumpUntil(Function() Messages.Any(Function(text) text.StartsWith("Echec")) AndAlso File.Exists(NCAPT & "\lien.txt"))
+                Dim launch = Find(Of Button)(form, "Button3")
+                launch.PerformClick()
+                PumpUntil(Function() launch.Enabled)
+                list = Link("list.txt")
+                launch.PerformClick()
+                PumpUntil(Function() launch.Enabled)
             Finally
                 WebRequest.DefaultWebProxy = sites
             End Try
             Assert.Equal(TaskStatus.RanToCompletion, answered.Status)
+            Assert.Equal(2, Messages.Count)
+            Assert.StartsWith("Echec", Messages.Last())
+            Assert.Equal(list, Link("list.txt"))
             Assert.Equal("", Link("lien.txt"))
         End Using
     End Sub
