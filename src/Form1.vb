@@ -497,7 +497,7 @@ Public Class Form1
                 _WebResponse.Close() 'Closes our response
 
                 Console.WriteLine(_Response)
-                TextBox3.Text = _Response
+                Me.Invoke(New MethodInvoker(Sub() TextBox3.Text = _Response))
 
                 Dim variable3 As String = TextBox3.Text
 
@@ -507,8 +507,8 @@ Public Class Form1
                 Dim variable4 As String
                 variable4 = variableiu(1)
 
-                TextBox4.Text = "http://" & variableiu(1).Replace("img]", "")
-                Me.LinkLabel1.Text = Me.TextBox4.Text
+                Me.Invoke(New MethodInvoker(Sub() TextBox4.Text = "http://" & variableiu(1).Replace("img]", "")))
+                Me.Invoke(New MethodInvoker(Sub() Me.LinkLabel1.Text = Me.TextBox4.Text))
             Catch ex As Exception
                 ' RunWorkerCompleted says "Echec", and no link of an earlier upload is written.
                 Throw

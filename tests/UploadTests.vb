@@ -60,10 +60,16 @@ Public Class UploadTests
     <Fact>
     Sub UpYourPicsWritesTheLinkOfTheStoredImage()
         Using form = StartForm(New Bitmap(1024, 768)), timer = AnswerMessages()
+            Dim threads As New List(Of Integer)
+            For Each name In {"TextBox3", "TextBox4", "LinkLabel1"}
+                AddHandler Find(Of Control)(form, name).TextChanged, Sub() threads.Add(Threading.Thread.CurrentThread.ManagedThreadId)
+            Next
             Find(Of CheckBox)(form, "CheckBox3").Checked = True
             Dim upload = Me.Upload(form)
             Assert.Equal("up-pics", upload(0))
             Assert.Equal("http://www.team-aaz.com/up-pics/images/" & Path.GetFileName(upload(1)), Link("lien.txt"))
+            ' The worker's answer reaches the controls on the form's own thread.
+            Assert.All(threads, Sub(id) Assert.Equal(Threading.Thread.CurrentThread.ManagedThreadId, id))
         End Using
     End Sub
 
