@@ -97,7 +97,9 @@ Public Class Form1
     End Sub
 
     Public Function ToBase64Image(ByVal path As String) As String
-        Return ToBase64Image(Image.FromFile(path))
+        Using source As Image = Image.FromFile(path)
+            Return ToBase64Image(source)
+        End Using
     End Function
 
     ''' <summary>
