@@ -75,8 +75,8 @@ Public Class Form1
 
         ' Each argument overwrites the previous one, so only the last path is used; with no
         ' arguments the picture box stays empty.
-        For Each motif In My.Application.CommandLineArgs
-            TextBox2.Text = motif
+        For Each argument In My.Application.CommandLineArgs
+            TextBox2.Text = argument
 
         Next
         PictureBox1.ImageLocation = TextBox2.Text
@@ -370,7 +370,7 @@ Public Class Form1
             Dim key As String
             Dim imageData As String
             Dim postString As String
-            Dim image As String
+            Dim listEntry As String
             Dim post As Byte()
             Dim pathImage As String = Me.TextBox1.Text
             imageData = Me.ToBase64Image(pathImage)
@@ -402,19 +402,19 @@ Public Class Form1
             reader.Close()
             requestStream.Close()
             response.Close()
-            Dim pathimg2 As String
-            pathimg2 = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "list.txt"
+            Dim listPath As String
+            listPath = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "list.txt"
             ' The pattern is greedy, but "." stops at a newline, so the match runs from the first
             ' opening tag to the last closing tag on one line. For example,
             ' "<original_image>X</original_image>" gives "X". With no match Value is "", so only
             ' "|" goes to list.txt and lien.txt gets an empty string.
-            image = Regex.Match(xmlResponse, "<original_image>.*</original_image>").Value.Replace("</original_image>", "").Replace("<original_image>", "") + "|"
-            File.AppendAllText(pathimg2, image)
-            Dim pathimg4 As String
-            pathimg4 = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "lien.txt"
+            listEntry = Regex.Match(xmlResponse, "<original_image>.*</original_image>").Value.Replace("</original_image>", "").Replace("<original_image>", "") + "|"
+            File.AppendAllText(listPath, listEntry)
+            Dim linkPath As String
+            linkPath = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "lien.txt"
             Dim imagelink As String
             imagelink = Regex.Match(xmlResponse, "<original_image>.*</original_image>").Value.Replace("</original_image>", "").Replace("<original_image>", "")
-            File.AppendAllText(pathimg4, imagelink)
+            File.AppendAllText(linkPath, imagelink)
 
 
             niMain.ShowBalloonTip(1, "DrateLor-Upload", "Upload de l'image terminé......", ToolTipIcon.Info)
@@ -426,22 +426,22 @@ Public Class Form1
             niMain.Visible = True
             niMain.ShowBalloonTip(0, "Lorvotia-Upload", "Upload en cours , veuillez patienter...", ToolTipIcon.Info)
 
-            Dim Nashlk As ImageShackUploader = New ImageShackUploader("")
-            Dim res As UploadResult = Nashlk.UploadFileToImageShack(Me.TextBox1.Text, ImageShackUploader.ResizingOptions.resample)
+            Dim uploader As ImageShackUploader = New ImageShackUploader("")
+            Dim res As UploadResult = uploader.UploadFileToImageShack(Me.TextBox1.Text, ImageShackUploader.ResizingOptions.resample)
 
             My.Computer.Audio.PlaySystemSound(SystemSounds.Beep)
 
-            Dim pathimg2 As String
-            pathimg2 = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "list.txt"
-            Dim yop As String
+            Dim listPath As String
+            listPath = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "list.txt"
+            Dim listEntry As String
             ' The link is read from the "image_link" entry of the result list.
-            yop = res.ResultList("image_link") & "|"
-            File.AppendAllText(pathimg2, yop)
-            Dim pathimg3 As String
-            pathimg3 = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "lien.txt"
-            Dim yop2 As String
-            yop2 = res.ResultList("image_link")
-            File.AppendAllText(pathimg3, yop2)
+            listEntry = res.ResultList("image_link") & "|"
+            File.AppendAllText(listPath, listEntry)
+            Dim linkPath As String
+            linkPath = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "lien.txt"
+            Dim imagelink As String
+            imagelink = res.ResultList("image_link")
+            File.AppendAllText(linkPath, imagelink)
 
             niMain.ShowBalloonTip(0, "Lorvotia-Upload", "Upload de l'image terminé...", ToolTipIcon.Info)
         End If
@@ -503,13 +503,13 @@ Public Class Form1
 
                 Dim variable3 As String = TextBox3.Text
 
-                Dim variableiu() As String
-                variableiu = variable3.Split("[")
+                Dim parts() As String
+                parts = variable3.Split("[")
 
                 Dim variable4 As String
-                variable4 = variableiu(1)
+                variable4 = parts(1)
 
-                Me.Invoke(New MethodInvoker(Sub() TextBox4.Text = "http://" & variableiu(1).Replace("img]", "")))
+                Me.Invoke(New MethodInvoker(Sub() TextBox4.Text = "http://" & parts(1).Replace("img]", "")))
                 Me.Invoke(New MethodInvoker(Sub() Me.LinkLabel1.Text = Me.TextBox4.Text))
             Catch ex As Exception
                 ' RunWorkerCompleted says "Echec", and no link of an earlier upload is written.
@@ -517,16 +517,16 @@ Public Class Form1
             End Try
 
             Try
-                Dim pathimg2 As String
-                pathimg2 = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "list.txt"
-                Dim yop As String
-                yop = Me.TextBox4.Text & "|"
-                File.AppendAllText(pathimg2, yop)
-                Dim pathimg3 As String
-                pathimg3 = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "lien.txt"
-                Dim yop2 As String
-                yop2 = Me.TextBox4.Text
-                File.AppendAllText(pathimg3, yop2)
+                Dim listPath As String
+                listPath = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "list.txt"
+                Dim listEntry As String
+                listEntry = Me.TextBox4.Text & "|"
+                File.AppendAllText(listPath, listEntry)
+                Dim linkPath As String
+                linkPath = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "lien.txt"
+                Dim imagelink As String
+                imagelink = Me.TextBox4.Text
+                File.AppendAllText(linkPath, imagelink)
 
                 niMain.ShowBalloonTip(1, "DrateLor-Upload", "Upload de l'image terminé......", ToolTipIcon.Info)
             Catch
