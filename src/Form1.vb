@@ -37,7 +37,7 @@ Public Class Form1
             ' Height follows width at the source ratio: a 1024x768 image with width 320 gives 240.
             ' Errors are swallowed, so with no image loaded, or a result above DimH's maximum of
             ' 10000, DimH keeps its old value.
-            DimH.Value = (DimL.Value / CDec(PictureBox1.Image.Width)) * PictureBox1.Image.Height
+            DimH.Value = (DimL.Value / PictureBox1.Image.Width) * PictureBox1.Image.Height
         Catch ex As Exception
         End Try
     End Sub
@@ -178,8 +178,6 @@ Public Class Form1
                     StringToAppendBuffer = ascii.GetBytes(sb.ToString())
                 End If
 
-                Dim LastCount As Integer = BodyBuffer.Length
-
                 'Resizes our body buffer for countaining our new field
                 Array.Resize(BodyBuffer, BodyBuffer.Length + StringToAppendBuffer.Length)
 
@@ -248,13 +246,11 @@ Public Class Form1
             End If
         Catch
         End Try
-        Dim myImage As IntPtr
         Try
             If CheckBox5.Checked = True Then
-                ' myImage is never assigned, so callbackData is IntPtr.Zero; CInt rounds the
-                ' dimension values. Any failure is swallowed, and Save comes last, so a failure
-                ' leaves no new file.
-                Monimage_mini = PictureBox1.Image.GetThumbnailImage(CInt(DimL.Value), CInt(DimH.Value), Nothing, myImage)
+                ' CInt rounds the dimension values. Any failure is swallowed, and Save comes last,
+                ' so a failure leaves no new file.
+                Monimage_mini = PictureBox1.Image.GetThumbnailImage(CInt(DimL.Value), CInt(DimH.Value), Nothing, IntPtr.Zero)
                 PictureBox1.Image = Monimage_mini
                 Monimage_mini.Save("c:\windows\temp\dratelor.jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
             End If
@@ -501,13 +497,8 @@ Public Class Form1
                 Console.WriteLine(_Response)
                 Me.Invoke(New MethodInvoker(Sub() TextBox3.Text = _Response))
 
-                Dim variable3 As String = TextBox3.Text
-
                 Dim parts() As String
-                parts = variable3.Split("[")
-
-                Dim variable4 As String
-                variable4 = parts(1)
+                parts = TextBox3.Text.Split("[")
 
                 Me.Invoke(New MethodInvoker(Sub() TextBox4.Text = "http://" & parts(1).Replace("img]", "")))
                 Me.Invoke(New MethodInvoker(Sub() Me.LinkLabel1.Text = Me.TextBox4.Text))
@@ -538,7 +529,6 @@ Public Class Form1
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
-        Dim item As ListViewItem
         Dim line As String
         Dim splittext() As String
         ' Since Button3_Click deletes lien.txt first, it holds only the link from this run.
@@ -556,7 +546,6 @@ Public Class Form1
         End If
 
         If File.Exists(filepath) Then
-            Dim infos() As String = New String() {"", "", "", "", ""} 'Création d'un tableau de taille 5.
             Using sr As New StreamReader(filepath)
                 Do While sr.EndOfStream = False
                     line = sr.ReadLine
@@ -565,7 +554,7 @@ Public Class Form1
                         ' written to lien.txt carry no "|".
                         splittext = line.Split("|")
 
-                        item = ListView1.Items.Add(splittext(0))
+                        ListView1.Items.Add(splittext(0))
 
                         'Puis on copie le lien dans le presse papier.
                         Clipboard.SetText(line)
@@ -577,7 +566,7 @@ Public Class Form1
                         MsgBox("Le lien a été copié dans le presse papier")
                         Me.Width = 530
                         Me.Height = 270
-                        Me.Opacity = CDbl(100)
+                        Me.Opacity = 100
                         Button6.Enabled = True
                         Button3.Enabled = True
                         DimL.Enabled = True
