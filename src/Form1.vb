@@ -362,7 +362,6 @@ Public Class Form1
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
         If CheckBox1.Checked Then
-            Dim client As New Net.WebClient()
             Dim key As String
             Dim imageData As String
             Dim postString As String
