@@ -451,10 +451,10 @@ Public Class Form1
                 Dim dataBuffer() As Byte
                 Dim boundary As String
 
-                Dim pathimg As String = TextBox1.Text
+                Dim pathImage As String = TextBox1.Text
 
                 formDataCreator.Fields.Add(Name:="uploadtype", Value:="on")
-                formDataCreator.Fields.Add(Name:="fichier", Value:=pathimg, IsFileField:=True)
+                formDataCreator.Fields.Add(Name:="fichier", Value:=pathImage, IsFileField:=True)
                 ' MAX_FILE_SIZE goes as a plain text field like the others; nothing here checks
                 ' the file size.
                 formDataCreator.Fields.Add(Name:="MAX_FILE_SIZE", Value:="5100000")
