@@ -71,7 +71,7 @@ Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Visible = True
-        Dim str As String
+        Dim folder As String
 
         ' Each argument overwrites the previous one, so only the last path is used; with no
         ' arguments the picture box stays empty.
@@ -82,8 +82,8 @@ Public Class Form1
         PictureBox1.ImageLocation = TextBox2.Text
         ' This folder holds lien.txt and list.txt. CreateDirectory does nothing when it already
         ' exists.
-        str = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT"
-        My.Computer.FileSystem.CreateDirectory(str)
+        folder = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT"
+        My.Computer.FileSystem.CreateDirectory(folder)
         ' Setting these fires their CheckedChanged handlers, which clear CheckBox5, CheckBox1 and
         ' CheckBox3. The default is therefore original size on ImageShack.
         CheckBox6.Checked = True
@@ -531,7 +531,7 @@ Public Class Form1
         Dim line As String
         Dim splittext() As String
         ' Since Button3_Click deletes lien.txt first, it holds only the link from this run.
-        Dim filepath As String = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "lien.txt"
+        Dim linkPath As String = My.Application.GetEnvironmentVariable("UserProfile") & "\AppData\local" & "\NCAPT\" & "lien.txt"
 
         Me.ListView1.Items.Clear()
 
@@ -544,8 +544,8 @@ Public Class Form1
             DimH.Enabled = True
         End If
 
-        If File.Exists(filepath) Then
-            Using sr As New StreamReader(filepath)
+        If File.Exists(linkPath) Then
+            Using sr As New StreamReader(linkPath)
                 Do While sr.EndOfStream = False
                     line = sr.ReadLine
                     If Not line = "" Then
