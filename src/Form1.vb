@@ -497,7 +497,7 @@ Public Class Form1
                 Me.Invoke(New MethodInvoker(Sub() TextBox3.Text = _Response))
 
                 Dim parts() As String
-                parts = TextBox3.Text.Split("[")
+                parts = _Response.Split("[")
 
                 Me.Invoke(New MethodInvoker(Sub() TextBox4.Text = "http://" & parts(1).Replace("img]", "")))
                 Me.Invoke(New MethodInvoker(Sub() Me.LinkLabel1.Text = Me.TextBox4.Text))
